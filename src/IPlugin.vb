@@ -1,5 +1,3 @@
-Imports System.Windows.Forms
-
 Public Interface IPlugin
 
     Sub Initialize(Host As IHost)

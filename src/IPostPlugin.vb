@@ -1,5 +1,3 @@
-Imports System.Windows.Forms
-
 Public Interface IPostPlugin
     Sub Initialize(Host As IHost)
     ReadOnly Property Name() As String

@@ -1,5 +1,3 @@
-Imports System.Windows.Forms
-
 ''' <summary>
 ''' Same members as IPlugin, yet separate: implementing one does not count as the other.
 ''' </summary>
